@@ -2,19 +2,36 @@
 # One entry for every part: ./project.sh setup | build | test | example | start
 set -euo pipefail
 cd "$(dirname "$0")"
-PROJECTS=(tests/*/*.vbproj examples/*/*.vbproj)
+PROJECTS=(002_DALNOLIXGaugeDebug/src/DALNOLIXGaugeDebug.vbproj tests/*/*.vbproj examples/*/*.vbproj)
+PROGRAM=002_DALNOLIXGaugeDebug/src/bin/Debug/net48/DALNOLIXGaugeDebug.exe
+SHIM=$PWD/stubs/ioctlshim/ioctlshim.so
 RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 
 setup() {
     local missing=()
-    for p in mono-complete xvfb; do dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p"); done
+    for p in mono-complete xvfb gcc python3; do dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p"); done
     if [ ${#missing[@]} -gt 0 ]; then
         apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y "${missing[@]}"
     fi
 }
 
 build() {
+    gcc -shared -fPIC -O2 -o "$SHIM" stubs/ioctlshim/ioctlshim.c -ldl
     for p in "${PROJECTS[@]}"; do dotnet build -nologo -v q "$p"; done
+}
+
+# The device stand-in on /dev/ttyUSB0 (settings: stubs/EnrafDevice/enraf_device.py --help), then
+# the program on $DISPLAY, or on a virtual display when none is given.
+start() {
+    python3 stubs/EnrafDevice/enraf_device.py "$@" &
+    local device=$!
+    trap 'kill $device 2>/dev/null' EXIT
+    sleep 1
+    if [ -n "${DISPLAY:-}" ]; then
+        MONO_IOMAP=all LD_PRELOAD="$SHIM" mono "$PROGRAM"
+    else
+        MONO_IOMAP=all LD_PRELOAD="$SHIM" xvfb-run -a -s "-screen 0 1280x800x24" mono "$PROGRAM"
+    fi
 }
 
 run_tests() {
@@ -38,5 +55,6 @@ case "${1:-build}" in
     build) setup; build ;;
     test) setup; build; run_tests ;;
     example) setup; build; mono examples/ShareModuleExample/bin/Debug/net48/ShareModuleExample.exe "${@:2}" ;;
-    *) echo "usage: $0 setup|build|test|example" >&2; exit 2 ;;
+    start) setup; build; start "${@:2}" ;;
+    *) echo "usage: $0 setup|build|test|example|start" >&2; exit 2 ;;
 esac

@@ -141,9 +141,9 @@ Public MustInherit Class ComAdapterBase
                             .StopBits = StopBits.One
                     End Select
 
-                    ' A threshold of 1 raises DataReceived for the first byte, and the handler
-                    ' reads everything buffered by then, so one event can carry several bytes.
-                    .ReceivedBytesThreshold = 1
+                    ' The default threshold of 1 raises DataReceived for the first byte, and the
+                    ' handler reads everything buffered by then, so one event can carry several
+                    ' bytes. It is left at its default, which Mono cannot set.
                 End With
                 AddHandler xComCtrl.DataReceived, AddressOf myComCtrl_DataReceived '指定数据接收处理函数
                 AddHandler xComCtrl.ErrorReceived, AddressOf myComCtrl_ErrorReceived
@@ -171,6 +171,7 @@ Public MustInherit Class ComAdapterBase
             Return False
         Else
             openCom(pThrowError)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then xReceivePollTimer = New Timer(20) With {.AutoReset = False, .Enabled = True}
             Return True
         End If
 
@@ -241,6 +242,21 @@ Public MustInherit Class ComAdapterBase
             MsgBox(ex.Message)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono never raises DataReceived, so there the received bytes are polled for and handed to the
+    ''' same handler, one poll at a time.
+    ''' </summary>
+    Private WithEvents xReceivePollTimer As Timer
+
+    Private Sub xReceivePollTimer_Elapsed(ByVal sender As Object, ByVal e As ElapsedEventArgs) Handles xReceivePollTimer.Elapsed
+        Try
+            If xComCtrl IsNot Nothing AndAlso xComCtrl.IsOpen AndAlso xComCtrl.BytesToRead > 0 Then myComCtrl_DataReceived(xComCtrl, Nothing)
+        Catch ex As Exception
+        Finally
+            If sender Is xReceivePollTimer Then xReceivePollTimer.Start()
+        End Try
     End Sub
 
     Private Sub myComCtrl_ErrorReceived(ByVal sender As System.Object, ByVal e As SerialErrorReceivedEventArgs)
@@ -330,6 +346,10 @@ Public MustInherit Class ComAdapterBase
     End Property
 
     Protected Sub closeCom()
+        If xReceivePollTimer IsNot Nothing Then
+            xReceivePollTimer.Enabled = False
+            xReceivePollTimer = Nothing
+        End If
         ' Does nothing when the port exists but is closed, so such a port keeps its handlers
         ' and reference.
         If xComCtrl IsNot Nothing AndAlso xComCtrl.IsOpen Then

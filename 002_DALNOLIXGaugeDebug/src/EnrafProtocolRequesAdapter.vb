@@ -128,7 +128,7 @@ Public Class EnrafProtocolRequesAdapter
     ''' <param name="pImportant"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function requestZ(ByVal pGauge As GaugeEnraf, ByVal pZCommand As String, ByVal pImportant As Boolean) As PacketEnrafRequest
+    Public Overloads Function requestZ(ByVal pGauge As GaugeEnraf, ByVal pZCommand As String, ByVal pImportant As Boolean) As PacketEnrafRequest
         Return request(New PacketEnrafRequest(pGauge.mContextProtocol, pGauge, pZCommand, pImportant))
     End Function
     ''' <summary>
@@ -138,7 +138,7 @@ Public Class EnrafProtocolRequesAdapter
     Public Overloads Function requestZ(ByVal pGaugeAddress As Int32, ByVal pZCommand As String, ByVal pImportant As Boolean) As PacketEnrafRequest
         Return request(New PacketEnrafRequest(Me._Protocol, pGaugeAddress, pZCommand, pImportant))
     End Function
-    Public Function requestZ3A(ByVal pGauge As GaugeEnraf, ByVal pImportant As Boolean) As PacketEnrafRequest
+    Public Overloads Function requestZ3A(ByVal pGauge As GaugeEnraf, ByVal pImportant As Boolean) As PacketEnrafRequest
         Return requestZ(pGauge, "3A", pImportant)
     End Function
     Public Overloads Function requestZ3A(ByVal pGaugeAddress As Int32, ByVal pImportant As Boolean) As PacketEnrafRequest

@@ -57,7 +57,7 @@ Public Class FrmCommConfigModify
         End Try
     End Sub
 
-    Protected Overridable Sub checkControl(ByVal sender As Object, ByVal e As System.EventArgs)
+    Protected Overridable Sub checkControl(ByVal sender As Object, ByVal e As System.EventArgs) Handles xCommPortConfig1.eChanged
         '系统状态设置完毕
         If Me.xCommPortConfig1.checkReady(False) Then
             Me.btnOK.Enabled = True

@@ -44,7 +44,7 @@ Public MustInherit Class GaugeBase
     ''' <summary>
     ''' The lock is created on first read of this property, not in the constructor.
     ''' </summary>
-    Public ReadOnly Property mRWLockWaitCommand As ReaderWriterLock
+    Public ReadOnly Property mRWLockWaitCommand As ReaderWriterLock Implements IProtocolRequest.mRWLockWaitCommand
         Get
             If (_RWLockCommand Is Nothing) Then
                 _RWLockCommand = New ReaderWriterLock()
@@ -54,7 +54,7 @@ Public MustInherit Class GaugeBase
     End Property
     '当前命令
     Protected _waitCommand As PacketProtocolBase
-    Public Property mWaitCommandQueue As PacketProtocolBase
+    Public Property mWaitCommandQueue As PacketProtocolBase Implements IProtocolRequest.mWaitCommandQueue
         Get
             Return _waitCommand
         End Get
@@ -177,7 +177,7 @@ Public MustInherit Class GaugeBase
             Return mData.mGID
         End Get
     End Property
-    Public ReadOnly Property mAddress As Integer
+    Public ReadOnly Property mAddress As Integer Implements IProtocolRequest.mAddress
         Get
             Return mData.fGaugeAddress
         End Get
@@ -201,7 +201,7 @@ Public MustInherit Class GaugeBase
     'thread execute flag, true if thread execute stop signal will sent and thread job will stop
     Private _Halt As Boolean = False
 
-    Public Property mHalt As Boolean Implements IThreadSoldier.mHalt
+    Public Property mHalt As Boolean Implements IThreadSoldier.mHalt, IProtocolRequest.mHalt
         Get
             Return _Halt
         End Get

@@ -464,7 +464,7 @@ Public MustInherit Class ProtocolBase
         Me.disposedValue = True
     End Sub
 
-    Public Sub Dispose()
+    Public Sub Dispose() Implements ISoldier.Dispose
         ' Set before teardown so a tick that fires meanwhile closes the timer and returns.
         _Halt = True
         Dispose(True)

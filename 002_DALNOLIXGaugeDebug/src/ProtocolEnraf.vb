@@ -451,11 +451,11 @@ Public Class ProtocolEnraf
         ' Frames failing the checksum are dropped before any attempt to match them to the
         ' request.
         Dim hBCC As SuccessFailResult = bccCheck(pFrame)
-        If hBCC.mResult = EMSuccessFail.mFail Then
+        If hBCC.mResult = EMSuccessFail.resultFail Then
             Return hBCC
         End If
         Dim hResponse As SuccessFailResult(Of PacketEnrafResponse) = checkAndCreateResponse(pFrame)
-        If hResponse.mResult <> EMSuccessFail.mSuccess Then
+        If hResponse.mResult <> EMSuccessFail.resultSuccess Then
             Return hResponse.toSuccessFailResult()
         End If
         Dim hRes As PacketEnrafResponse = CType(hResponse.mValue, PacketEnrafResponse)

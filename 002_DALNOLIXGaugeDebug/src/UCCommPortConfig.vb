@@ -87,7 +87,7 @@ Public Class UCCommPortConfig
     Private _loaded As Boolean
 
 
-    Public Property mLoaded() As Boolean
+    Public Property mLoaded() As Boolean Implements IFormPart.mLoaded
         Get
             Return _loaded
         End Get
@@ -132,6 +132,12 @@ Public Class UCCommPortConfig
 
     Private Sub xTextBoxRemark_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles xTextBoxRemark.KeyUp
         If Not DesignMode AndAlso mLoaded Then RaiseEvent eChanged(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' The part has no controls of its own to switch; its container checks it through checkReady.
+    ''' </summary>
+    Public Sub checkControl(ByVal sender As Object, ByVal pIsChange As Boolean) Implements IFormPart.checkControl
     End Sub
 
     Public Function checkReady(ByVal pThrowException As Boolean) As Boolean Implements IFormPart.checkReady
