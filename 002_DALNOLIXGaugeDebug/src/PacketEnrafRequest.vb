@@ -105,9 +105,9 @@ Public Class PacketEnrafRequest
         End Try
     End Function
     Public Function isEqual(ByVal pData As PacketEnrafRequest) As Boolean
-        ' Gauge addresses are Nullable. If either is null, the comparison yields Nothing, which
-        ' converts to False, so such packets never match here.
-        Return Me.mCIUAddress = pData.mCIUAddress AndAlso Me.mGaugeAddress = pData.mGaugeAddress AndAlso _
+        ' Gauge addresses are Nullable: two CIU packets, which have none, are equal there, and a
+        ' null address never equals a set one.
+        Return Me.mCIUAddress = pData.mCIUAddress AndAlso Nullable.Equals(Me.mGaugeAddress, pData.mGaugeAddress) AndAlso _
                         Me.mTypeOfInstrument = pData.mTypeOfInstrument AndAlso Me.mTypeOfRecord = pData.mTypeOfRecord AndAlso _
                         Me.mZCommand = pData.mZCommand
     End Function

@@ -174,7 +174,7 @@ Namespace DevComponents.DotNetBar
     Public Class ButtonItem
         Inherits BaseItem
 
-        Private ReadOnly _Button As New Button With {.AutoSize = True, .TextImageRelation = TextImageRelation.ImageAboveText}
+        Private ReadOnly _Button As New Button With {.AutoSize = True, .TextImageRelation = TextImageRelation.ImageBeforeText}
         Private ReadOnly _Arrow As New Button With {.Text = "▾", .Width = 18, .Dock = DockStyle.Right, .Visible = False}
 
         Public Sub New()
