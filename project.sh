@@ -37,7 +37,7 @@ start() {
 run_tests() {
     local passed=0 failed=0 line total errors fails skipped
     for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-        out=$(MONO_IOMAP=all xvfb-run -a mono "$RUNNER" "$dll" 2>&1) || true
+        out=$(MONO_IOMAP=all LD_PRELOAD="$SHIM" xvfb-run -a mono "$RUNNER" "$dll" 2>&1) || true
         echo "$out"
         line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
         if [ -z "$line" ]; then failed=$((failed + 1)); continue; fi

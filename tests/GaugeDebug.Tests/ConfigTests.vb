@@ -1,0 +1,60 @@
+Imports System.IO
+Imports System.IO.Ports
+
+''' <summary>
+''' Save and load go through the user's configuration file, which is kept aside meanwhile.
+''' </summary>
+Public Class ConfigTests
+    Implements IDisposable
+
+    Private ReadOnly mFile As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\MAX_GaugeDebug.xml"
+    Private ReadOnly mKept As String = mFile & ".kept"
+
+    Public Sub New()
+        If File.Exists(mFile) Then File.Move(mFile, mKept)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(mFile)
+        If File.Exists(mKept) Then File.Move(mKept, mFile)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutASavedConfigurationTheDefaultsAreTaken()
+        Using New DeviceStandIn()
+            Dim lConfig As New MyConfig
+            lConfig.loadData()
+            With lConfig.mCurrentCommConfig
+                Assert.Equal(My.Computer.Ports.SerialPortNames(0), .commPort)
+                Assert.Equal(9600, .baudRate)
+                Assert.Equal(7, .dataBits)
+                Assert.Equal(Parity.Even, .parity)
+                Assert.Equal(StopBits.One, .stopBits)
+                Assert.Equal(0, .fCIUAddress)
+                Assert.Equal({1, 2, 3}, .mGaugeList.Select(Function(p) p.mAddress))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASavedConfigurationLoadsBack()
+        Dim lSaved As New MyConfig With {.mConfigComm = New Config_CIU With {.commPort = "/dev/ttyS3", .baudRate = 4800, .parity = Parity.Odd, .dataBits = 8, .stopBits = StopBits.Two, .fCIUAddress = 5}}
+        Dim lGauge As New Config_Gauge(4)
+        lGauge.mCommandList.Add(New Config_Command(lGauge) With {.mCommand = "BZ3A", .mNeedSave = True})
+        lSaved.mConfigComm.mGaugeList.Add(lGauge)
+        lSaved.saveConfig()
+
+        Dim lLoaded As New MyConfig
+        lLoaded.loadData()
+        With lLoaded.mCurrentCommConfig
+            Assert.Equal("/dev/ttyS3", .commPort)
+            Assert.Equal(4800, .baudRate)
+            Assert.Equal(Parity.Odd, .parity)
+            Assert.Equal(StopBits.Two, .stopBits)
+            Assert.Equal(5, .fCIUAddress)
+            Assert.Equal(4, .mGaugeList.Single().mAddress)
+            Assert.Equal("BZ3A", .mGaugeList.Single().mCommandList.Single().mCommand)
+            Assert.Equal(4, .mGaugeList.Single().mCommandList.Single().mGaugeAddress)
+        End With
+    End Sub
+End Class
