@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.IO.Ports
+Imports System.Windows.Forms
 
 ''' <summary>
 ''' Save and load go through the user's configuration file, which is kept aside meanwhile.
@@ -33,6 +34,27 @@ Public Class ConfigTests
                 Assert.Equal(0, .fCIUAddress)
                 Assert.Equal({1, 2, 3}, .mGaugeList.Select(Function(p) p.mAddress))
             End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheMainFormUsesTheSavedLineAndTakesATypedGauge()
+        Using lDevice As New DeviceStandIn(), lForm As New FrmMain
+            Dim lSaved As New MyConfig With {.mConfigComm = DeviceStandIn.config(0, New Config_Gauge(1), New Config_Gauge(2))}
+            lSaved.saveConfig()
+            lForm.Show()
+            Application.DoEvents()
+            Assert.Equal(DeviceStandIn.mPort, lForm.xCurrentCOM.Text)
+            Assert.Equal("0", lForm.xCurrenCIU.Text)
+            Assert.Equal(1, lForm.xManualCommand.mGauge.mAddress)
+            Assert.Same(MyHub.mProtocol, lForm.xManualCommand.mGauge.mContextProtocol)
+
+            lForm.xGaugeAddress.SelectedIndex = -1
+            lForm.xGaugeAddress.Text = "5"
+            lForm.ValidateChildren()
+            Assert.Equal(5, lForm.xManualCommand.mGauge.mAddress)
+            Assert.True(MyHub.mProtocol.mGaugeList.ContainsKey(5))
+            MyHub.mProtocol.Dispose()
         End Using
     End Sub
 
