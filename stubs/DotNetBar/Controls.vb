@@ -126,6 +126,7 @@ Namespace DevComponents.DotNetBar
         Private _SelectedItem As BaseItem
 
         Public Sub New()
+            WrapContents = False
             AddHandler Items.eRemoved, AddressOf onItemRemoved
         End Sub
 
@@ -141,11 +142,18 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As eOrientation)
                 FlowDirection = If(value = eOrientation.Vertical, FlowDirection.TopDown, FlowDirection.LeftToRight)
-                WrapContents = MultiLine
             End Set
         End Property
 
         Public Property MultiLine As Boolean
+            Get
+                Return WrapContents
+            End Get
+            Set(value As Boolean)
+                WrapContents = value
+            End Set
+        End Property
+
         Public Property ResizeItemsToFit As Boolean
         Public Property HorizontalItemAlignment As eHorizontalItemsAlignment
 
