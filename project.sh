@@ -24,8 +24,7 @@ build() {
 # the program on $DISPLAY, or on a virtual display when none is given.
 start() {
     python3 stubs/EnrafDevice/enraf_device.py "$@" &
-    local device=$!
-    trap 'kill $device 2>/dev/null' EXIT
+    trap "kill $! 2>/dev/null" EXIT
     sleep 1
     if [ -n "${DISPLAY:-}" ]; then
         MONO_IOMAP=all LD_PRELOAD="$SHIM" mono "$PROGRAM"

@@ -27,16 +27,16 @@ Public Class FrmMain
 
                     If dlg1.ShowDialog = Windows.Forms.DialogResult.OK Then
                         mConfig.saveConfig()
-                        Me.startCommunication()
                         bindGauge()
+                        Me.startCommunication()
                     End If
                     dlg1.Close()
                 Else
                     Dim dlg2 As Form = FrmCommConfigModify
                     If (dlg2.ShowDialog = Windows.Forms.DialogResult.OK) Then
                         mConfig.saveConfig()
-                        Me.startCommunication()
                         bindGauge()
+                        Me.startCommunication()
                     End If
                     dlg2.Close()
                 End If

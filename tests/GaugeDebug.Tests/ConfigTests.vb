@@ -54,6 +54,22 @@ Public Class ConfigTests
             lForm.ValidateChildren()
             Assert.Equal(5, lForm.xManualCommand.mGauge.mAddress)
             Assert.True(MyHub.mProtocol.mGaugeList.ContainsKey(5))
+
+            ' Reconfigured with the known parameters unchanged: the panel takes the first gauge of
+            ' the new protocol, the one the box shows.
+            Using lTimer As New Timer With {.Interval = 50}
+                AddHandler lTimer.Tick, Sub()
+                                            Dim lAdapter = Application.OpenForms.OfType(Of FMCommAdapter)().FirstOrDefault(Function(p) p.Visible)
+                                            If lAdapter IsNot Nothing Then lAdapter.xConfigByKnow.PerformClick()
+                                            Dim lModify = Application.OpenForms.OfType(Of FrmCommConfigModify)().FirstOrDefault(Function(p) p.Visible)
+                                            If lModify IsNot Nothing Then lModify.btnOK.PerformClick()
+                                        End Sub
+                lTimer.Start()
+                lForm.xConfig.performClick()
+            End Using
+            Assert.Equal(1, CType(lForm.xGaugeAddress.SelectedItem, Config_Gauge).mAddress)
+            Assert.Equal(1, lForm.xManualCommand.mGauge.mAddress)
+            Assert.Same(MyHub.mProtocol, lForm.xManualCommand.mGauge.mContextProtocol)
             MyHub.mProtocol.Dispose()
         End Using
     End Sub
