@@ -69,8 +69,4 @@ Public Class FMTimerCommand
             End If
         End Using
     End Sub
-
-    Private Sub xClose_Click(sender As Object, e As EventArgs) Handles xClose.Click
-        Me.Close()
-    End Sub
 End Class
