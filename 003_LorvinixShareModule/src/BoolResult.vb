@@ -335,7 +335,7 @@ End Class
         Return result
     End Function
     Public Shared Shadows Function doFuncListSimple(ParamArray pNextHandler() As Func(Of YesNoResult)) As YesNoResult
-        Return DirectCast(YesNoResult(Of Integer).doFuncListSimple(pNextHandler), YesNoResult)
+        Return If(TryCast(YesNoResult(Of Integer).doFuncListSimple(pNextHandler), YesNoResult), mUnknownResult)
     End Function
     ''' <summary>
     ''' Each handler receives the previous result, and the first receives the shared unknown

@@ -196,8 +196,9 @@ End Class
         Me.mInfo = pInfo
     End Sub
 
-    Public Sub New(ByVal pResult As EMEndContinue, ByVal pValue As String, ByVal pMax As Integer, ByVal pMin As Integer)
-        Me.New(pResult, pValue)
+    Public Sub New(ByVal pResult As EMEndContinue, ByVal pInfo As String, ByVal pMax As Integer, ByVal pMin As Integer)
+        Me.New(pResult)
+        Me.mInfo = pInfo
         Me.mMax = pMax
         Me.mMin = pMin
         Me.mStep = pMin

@@ -22,8 +22,8 @@ Public Class SuccessFailResult(Of TValue)
     Public Shared ReadOnly Property mSuccessResult As SuccessFailResult(Of TValue)
         Get
             ' The same cached instance is handed to every caller. It is replaced with a fresh one
-            ' only when a caller has set a non-empty mInfo on it. No other field is checked.
-            If Not String.IsNullOrEmpty(_SuccessResult.mInfo) Then
+            ' once a caller has changed its result, status, value or info.
+            If isChanged(_SuccessResult, EMSuccessFail.resultSuccess) Then
                 _SuccessResult = New SuccessFailResult(Of TValue)(EMSuccessFail.resultSuccess, String.Empty)
             End If
             Return _SuccessResult
@@ -41,9 +41,8 @@ Public Class SuccessFailResult(Of TValue)
     ''' <remarks>可以用此方式减少，对象新建频率</remarks>
     Public Shared ReadOnly Property mFailResult As SuccessFailResult(Of TValue)
         Get
-            ' Same rule as the success cache. Only a non-empty mInfo causes the shared fail
-            ' instance to be rebuilt.
-            If Not String.IsNullOrEmpty(_FailResult.mInfo) Then
+            ' Same rule as the success cache.
+            If isChanged(_FailResult, EMSuccessFail.resultFail) Then
                 _FailResult = New SuccessFailResult(Of TValue)(EMSuccessFail.resultFail, String.Empty)
             End If
             Return _FailResult
@@ -63,7 +62,7 @@ Public Class SuccessFailResult(Of TValue)
         Get
             ' The same backing field serves mDoNothing too, so both properties hand out the same
             ' shared instance.
-            If Not String.IsNullOrEmpty(_DoNothingResult.mInfo) Then
+            If isChanged(_DoNothingResult, EMSuccessFail.resultDoNothing) Then
                 _DoNothingResult = New SuccessFailResult(Of TValue)(EMSuccessFail.resultDoNothing, String.Empty)
             End If
             Return _DoNothingResult
@@ -78,12 +77,20 @@ Public Class SuccessFailResult(Of TValue)
         Get
             ' This is an alias of mDoNothingResult and reads and rebuilds the same
             ' _DoNothingResult field.
-            If Not String.IsNullOrEmpty(_DoNothingResult.mInfo) Then
+            If isChanged(_DoNothingResult, EMSuccessFail.resultDoNothing) Then
                 _DoNothingResult = New SuccessFailResult(Of TValue)(EMSuccessFail.resultDoNothing, String.Empty)
             End If
             Return _DoNothingResult
         End Get
     End Property
+
+    ''' <summary>
+    ''' True once a caller has changed a shared instance: its result, status, value or info.
+    ''' </summary>
+    Protected Shared Function isChanged(pShared As SuccessFailResult(Of TValue), pResult As EMSuccessFail) As Boolean
+        Return Not String.IsNullOrEmpty(pShared.mInfo) OrElse pShared.mResult <> pResult OrElse pShared.mStatus <> 0 OrElse
+            Not EqualityComparer(Of TValue).Default.Equals(pShared.mValue, Nothing)
+    End Function
 
 #End Region
 

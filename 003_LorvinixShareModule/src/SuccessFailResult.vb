@@ -510,14 +510,14 @@ Public Class SuccessFailResult
         End Get
     End Property
     ''' <summary>
-    ''' Returns one shared instance that every caller sees. A new one is built only when its mInfo
-    ''' is non-empty. Any other member written on the returned object, such as mStatus, mValue or
-    ''' mMsgShowed, stays for every later caller. In VB string comparison, Nothing equals
-    ''' String.Empty, so setting mInfo to Nothing does not cause a new instance.
+    ''' Returns one shared instance that every caller sees. A new one is built once a caller has
+    ''' changed its result, status, value or info. Any other member written on the returned object,
+    ''' such as mMsgShowed, stays for every later caller. Setting mInfo to Nothing does not cause a
+    ''' new instance.
     ''' </summary>
     Public Shared ReadOnly Property mSuccess As SuccessFailResult
         Get
-            If _SuccessResult.mInfo <> String.Empty Then
+            If isChanged(_SuccessResult, EMSuccessFail.resultSuccess) Then
                 _SuccessResult = New SuccessFailResult(EMSuccessFail.resultSuccess, String.Empty)
             End If
             Return _SuccessResult
@@ -534,7 +534,7 @@ Public Class SuccessFailResult
     ''' </summary>
     Public Shared ReadOnly Property mFail As SuccessFailResult
         Get
-            If _FailResult.mInfo <> String.Empty Then
+            If isChanged(_FailResult, EMSuccessFail.resultFail) Then
                 _FailResult = New SuccessFailResult(EMSuccessFail.resultFail, String.Empty)
             End If
             Return _FailResult
@@ -551,7 +551,7 @@ Public Class SuccessFailResult
     ''' </summary>
     Public Shared ReadOnly Property mDoNothing As SuccessFailResult
         Get
-            If _DoNothingResult.mInfo <> String.Empty Then
+            If isChanged(_DoNothingResult, EMSuccessFail.resultDoNothing) Then
                 _DoNothingResult = New SuccessFailResult(EMSuccessFail.resultDoNothing, String.Empty)
             End If
             Return _DoNothingResult

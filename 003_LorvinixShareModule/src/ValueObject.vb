@@ -80,7 +80,8 @@ Public Class ValueObject(Of T)
     End Function
 
     ''' <summary>
-    ''' A Nothing other gives -1, and two Nothing values give 0. Numeric values compare by their
+    ''' A Nothing other gives -1, and two Nothing values give 0. A Nothing value sorts before a set
+    ''' one, as a Nothing text does in compareByText. Numeric values compare by their
     ''' difference passed through CInt: 1.2 against 1.0 gives 0, and 2.7 against 1.2 gives 2. A
     ''' difference beyond the Integer range throws OverflowException. Any other values compare by
     ''' their ToString text.
@@ -89,6 +90,8 @@ Public Class ValueObject(Of T)
         If pOther IsNot Nothing Then
             If mValue Is Nothing AndAlso pOther.mValue Is Nothing Then
                 Return 0
+            ElseIf mValue Is Nothing OrElse pOther.mValue Is Nothing Then
+                Return If(mValue Is Nothing, -1, 1)
             ElseIf IsNumeric(Me.mValue) AndAlso IsNumeric(pOther.mValue) Then
                 Return CInt(Val(Me.mValue) - Val(pOther.mValue))
             Else

@@ -22,6 +22,9 @@ Public Class HolderTests
         Assert.Equal(EMEndContinue.resultContinue, lStep.mResult)
         Assert.Equal(10, lStep.mMax)
         Assert.Equal("p", lStep.mInfo)
+        Dim lTyped As New NextStepResult(Of Integer)(EMEndContinue.resultContinue, "copying", 10, 2)
+        Assert.Equal("copying", lTyped.mInfo)
+        Assert.Equal(2, lTyped.mStep)
     End Sub
 
     <Fact>
@@ -38,6 +41,9 @@ Public Class HolderTests
         Assert.Equal(2, New ValueObject("a", 2.7).CompareTo(New ValueObject("b", 1.2)))
         Assert.True(New ValueObject("a", "apple").CompareTo(New ValueObject("b", "banana")) < 0)
         Assert.Equal(-1, New ValueObject("a", 1).CompareTo(Nothing))
+        Dim lUnset As New List(Of ValueObject) From {New ValueObject("set", "x"), New ValueObject("unset", Nothing)}
+        lUnset.Sort()
+        Assert.Equal("unset", lUnset(0).text)
         Dim lList As New List(Of ValueObject) From {New ValueObject("b", 1), New ValueObject("a", 2)}
         lList.Sort(AddressOf ValueObject(Of Object).compareByText)
         Assert.Equal("a", lList(0).text)

@@ -36,6 +36,11 @@ Public Class ResultTests
         lShared.mInfo = "changed"
         Assert.NotSame(lShared, SuccessFailResult.mSuccess)
         Assert.Equal(String.Empty, SuccessFailResult.mSuccess.mInfo)
+        ' A result, status or value written on a shared default is not seen by the next caller.
+        SuccessFailResult(Of String).mSuccessResult.setFail()
+        Assert.Equal(EMSuccessFail.resultSuccess, SuccessFailResult(Of String).mSuccessResult.mResult)
+        SuccessFailResult.mFail.setRetry()
+        Assert.Equal(0, CInt(SuccessFailResult.mFail.mStatus))
     End Sub
 
     <Fact>
@@ -88,6 +93,7 @@ Public Class ResultTests
 
         Dim lNo = YesNoResult.doFuncListSimple(Function() YesNoResult.mYes, Function() YesNoResult.createNoResult("n"), Function() YesNoResult.createYesResult("y"))
         Assert.Equal("n", lNo.mInfo)
+        Assert.Same(YesNoResult.mUnknown, YesNoResult.doFuncListSimple(New Func(Of YesNoResult)() {Nothing}))
 
         Dim lRan As Boolean = False
         SuccessFailResult.FuncThenAct(SuccessFailResult.createFailResult("f"), Sub() lRan = True)
