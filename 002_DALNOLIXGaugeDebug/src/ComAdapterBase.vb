@@ -126,6 +126,8 @@ Public MustInherit Class ComAdapterBase
                     ' the outer Catch reports it.
                     .Parity = CType([Enum].Parse(GetType(Parity), mCommConfig.parity), Parity)
                     .DataBits = mCommConfig.dataBits
+                    .ReadBufferSize = _readBufferSize
+                    .WriteBufferSize = _writeBufferSize
                     ' SerialPort rejects StopBits.None, so None and any unknown value are
                     ' mapped to One.
                     Select Case mCommConfig.stopBits
@@ -152,6 +154,8 @@ Public MustInherit Class ComAdapterBase
             End Try
 
         Catch ex As Exception
+            ' A port whose settings failed is dropped, so it is never opened with defaults.
+            xComCtrl = Nothing
             If pThrowError Then
                 Throw ex
             Else
@@ -159,10 +163,10 @@ Public MustInherit Class ComAdapterBase
             End If
         End Try
 
-        ' The port reference is Nothing here only if the SerialPort object was never created.
+        ' The port reference is Nothing here if the SerialPort object could not be created with
+        ' the configured settings.
         If xComCtrl Is Nothing Then
             err = "串口没有正确初始化,不能开始通讯"
-            MsgBox(err)
             If pThrowError Then
                 Throw New Exception(err)
             Else
@@ -172,7 +176,8 @@ Public MustInherit Class ComAdapterBase
         Else
             openCom(pThrowError)
             If Type.GetType("Mono.Runtime") IsNot Nothing Then xReceivePollTimer = New Timer(20) With {.AutoReset = False, .Enabled = True}
-            Return True
+            ' openCom shows and swallows an open failure when pThrowError is False.
+            Return xComCtrl.IsOpen
         End If
 
     End Function
@@ -225,6 +230,8 @@ Public MustInherit Class ComAdapterBase
             ' Serialises DataReceived handlers so that their reads and receiveData calls never
             ' interleave.
             SyncLock mCommReceiveLock
+                ' closeCom takes this lock too, so the port is either still open here or gone.
+                If xComCtrl Is Nothing Then Exit Sub
                 ' Any DataReceived event clears the no-answer count, even one that reads no
                 ' bytes.
                 mNoAnswerCount = 0
@@ -279,6 +286,7 @@ Public MustInherit Class ComAdapterBase
         End Select
 
         If _showIOError Then
+            MsgBox(exp.Message)
         End If
     End Sub
 
@@ -325,23 +333,25 @@ Public MustInherit Class ComAdapterBase
     End Property
 
     ''' <summary>
-    ''' Setting this is accepted only before the port is opened, because SerialPort rejects a
-    ''' buffer-size change while open.
+    ''' Kept here and given to the port when run creates it, because SerialPort rejects a
+    ''' buffer-size change while open; a change after run takes effect at the next run.
     ''' </summary>
+    Private _readBufferSize As Integer = 4096
+    Private _writeBufferSize As Integer = 2048
     Public Overrides Property readBufferSize() As Integer
         Get
-            Return xComCtrl.ReadBufferSize
+            Return _readBufferSize
         End Get
         Set(ByVal value As Integer)
-            xComCtrl.ReadBufferSize = value
+            _readBufferSize = value
         End Set
     End Property
     Public Overrides Property writeBufferSize() As Integer
         Get
-            Return xComCtrl.WriteBufferSize
+            Return _writeBufferSize
         End Get
         Set(ByVal value As Integer)
-            xComCtrl.WriteBufferSize = value
+            _writeBufferSize = value
         End Set
     End Property
 
@@ -356,12 +366,15 @@ Public MustInherit Class ComAdapterBase
             Try
                 mRWLockIOAdapter.AcquireWriterLock(1000)
                 Try
-                    RemoveHandler xComCtrl.DataReceived, AddressOf myComCtrl_DataReceived '指定数据接收处理函数
-                    RemoveHandler xComCtrl.ErrorReceived, AddressOf myComCtrl_ErrorReceived
-                    xComCtrl.DiscardOutBuffer()
-                    xComCtrl.DiscardInBuffer()
-                    xComCtrl.Dispose()
-                    xComCtrl = Nothing
+                    ' Waits for a receive handler that is reading the port.
+                    SyncLock mCommReceiveLock
+                        RemoveHandler xComCtrl.DataReceived, AddressOf myComCtrl_DataReceived '指定数据接收处理函数
+                        RemoveHandler xComCtrl.ErrorReceived, AddressOf myComCtrl_ErrorReceived
+                        xComCtrl.DiscardOutBuffer()
+                        xComCtrl.DiscardInBuffer()
+                        xComCtrl.Dispose()
+                        xComCtrl = Nothing
+                    End SyncLock
                 Finally
                     mRWLockIOAdapter.ReleaseWriterLock()
                 End Try

@@ -93,6 +93,8 @@ Public Class EnrafMeasureManual
                 End If
                 Me._SoldierProgress = Nothing
                 Me._SoldierComplete = Nothing
+                ' Stops the ticks, which would otherwise go on and keep this object alive.
+                If Not Me._Timer Is Nothing Then Me._Timer.Dispose()
             End If
         End If
         Me.disposedValue = True

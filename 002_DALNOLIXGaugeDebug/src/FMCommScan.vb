@@ -64,6 +64,8 @@ Public Class FMCommScan
     End Sub
 
     Private Sub xScanCIU_Click(sender As Object, e As EventArgs) Handles xScanCIU.Click
+        ' Both scans share the request and its wait event, so only one runs at a time.
+        If Me.xBackScanCIU.IsBusy OrElse Me.xBackScanGauge.IsBusy Then Exit Sub
 
         '已经扫描存在
         If Me.xCIUItems.Items.Count > 0 Then
@@ -211,6 +213,8 @@ Public Class FMCommScan
                                 mPr.init(mConfig)
                                 mPr.run(True)
                                 Dim mAdapter As New EnrafProtocolRequesAdapter(mPr, mPr)
+                                ' A late reply to the previous request must not count for this one.
+                                Me._autoResetEvent.Reset()
                                 ' The request is stored in a field before waiting, because the
                                 ' receive handler matches replies against it.
                                 Me._RequestData = mAdapter.requestX(j, True)
@@ -323,6 +327,7 @@ Public Class FMCommScan
         Me.xScanGauge.Visible = False
         Me.xScanGauge.Tag = Nothing
         Me.xPanelGauge.Refresh()
+        checkControl()
 
     End Sub
 
@@ -411,9 +416,12 @@ Public Class FMCommScan
             MsgBox("请选择已扫描的CIU项", MsgBoxStyle.OkOnly, My.Application.Info.Title)
             Exit Sub
         End If
+        If Me.xBackScanCIU.IsBusy OrElse Me.xBackScanGauge.IsBusy Then Exit Sub
 
         If Me.xGaugeItems.Items.Count > 0 Then
             If MsgBox("当前已有扫描的仪表结果，在新的扫描之前是否把当前列表清空?", MsgBoxStyle.YesNo, My.Application.Info.ProductName) = MsgBoxResult.Yes Then
+                ' The gauges found before are dropped from the CIU's configuration too.
+                CType(Me.xScanGauge.Tag, Config_CIU).mGaugeList.Clear()
                 Me.xGaugeItems.Items.Clear()
                 Me.xGaugeItems.Refresh()
             End If
@@ -459,6 +467,7 @@ Public Class FMCommScan
                     mPr.init(mConfig)
                     mPr.run(True)
                     Dim mAdapter As New EnrafProtocolRequesAdapter(mPr, mPr)
+                    Me._autoResetEvent.Reset()
                     ' The gauge address is sent through the CIU settings chosen in the CIU list.
                     Me._RequestData = mAdapter.requestZ3A(i, True)
 
@@ -539,7 +548,7 @@ Public Class FMCommScan
 
     Private Sub xBackScanGauge_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles xBackScanGauge.RunWorkerCompleted
         Me.xGaugeScanProgress.Visible = False
-        showCIUScanHelp("")
+        showGaugeScanHelp("")
         Me.xStopScanGauge.Visible = False
         Me.xPanelGauge.Refresh()
 
@@ -575,8 +584,8 @@ Public Class FMCommScan
     End Sub
 
     Private Sub checkControl()
-        ' This is called at load and when either scan completes. OK needs a selected CIU item that
-        ' carries a configuration.
+        ' This is called at load, when the CIU selection changes and when either scan completes.
+        ' OK needs a selected CIU item that carries a configuration.
         If Me.xCIUItems.SelectedItem Is Nothing OrElse Me.xCIUItems.SelectedItem.Tag Is Nothing Then
             Me.xOK.Enabled = False
         Else

@@ -87,9 +87,9 @@ Public Class FMTimerCommandModify
     End Sub
 
     Private Sub xCommand_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles xCommand.KeyUp
+        Dim lCaret As Integer = xCommand.SelectionStart
         xCommand.Text = xCommand.Text.ToUpper()
-        ' Replacing Text puts the caret back at the start, so it is moved to the end after every
-        ' key; editing mid-text still jumps to the end.
-        xCommand.SelectionStart = xCommand.Text.Length
+        ' Replacing Text puts the caret back at the start, so it is put back where it was.
+        xCommand.SelectionStart = lCaret
     End Sub
 End Class

@@ -18,8 +18,8 @@ Public Class FrmMain
                 If (dlg.mConfigByScan) Then
                     Dim dlg1 As FMCommScan = FMCommScan
 
-                    ' The protocol is released before the scan dialog opens. If the scan is
-                    ' cancelled, it is not restarted and mProtocol stays Nothing.
+                    ' The protocol is released before the scan dialog opens, so the scan can use the
+                    ' port. If the scan is cancelled, it is started again on the unchanged settings.
                     If (mProtocol IsNot Nothing) Then
                         mProtocol.Dispose()
                         mProtocol = Nothing
@@ -28,6 +28,8 @@ Public Class FrmMain
                     If dlg1.ShowDialog = Windows.Forms.DialogResult.OK Then
                         mConfig.saveConfig()
                         bindGauge()
+                        Me.startCommunication()
+                    Else
                         Me.startCommunication()
                     End If
                     dlg1.Close()
@@ -109,8 +111,11 @@ Public Class FrmMain
 
         ' Binds the current selection to the new protocol's gauge list; without this the new
         ' protocol would have no gauge for the manual command panel.
+        ' A typed address that the panel already shows is taken into the new protocol too.
         If (xGaugeAddress.SelectedItem IsNot Nothing) Then
             setGauge(CType(xGaugeAddress.SelectedItem, Config_Gauge))
+        ElseIf (xManualCommand.mGauge IsNot Nothing) Then
+            setGauge(mGaugeAddress)
         End If
 
     End Sub
@@ -165,6 +170,9 @@ Public Class FrmMain
                 mProtocol.mGaugeList.Add(pGaugeAddress, m1)
             End If
 
+            ' The handler is taken off the gauge shown before, which may be this one, so it is
+            ' attached once.
+            If (xManualCommand.mGauge IsNot Nothing) Then RemoveHandler xManualCommand.mGauge.eMissionExecute, AddressOf Me.Gauge_eMissionExecute
             xManualCommand.setGauge(m1)
             If (xManualCommand.mGauge IsNot Nothing) Then
                 AddHandler xManualCommand.mGauge.eMissionExecute, AddressOf Me.Gauge_eMissionExecute
@@ -212,13 +220,13 @@ Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Cancelling keeps focus in the box. Validated then only converts typed text that passed
-    ''' IsNumeric.
+    ''' Cancelling keeps focus in the box. Validated then only converts typed text that is a whole
+    ''' number.
     ''' </summary>
     Private Sub xGaugeAddress_Validating(sender As Object, e As CancelEventArgs) Handles xGaugeAddress.Validating
 
         If (xGaugeAddress.SelectedItem Is Nothing) Then
-            If Not IsNumeric(xGaugeAddress.Text) Then
+            If Not Integer.TryParse(xGaugeAddress.Text, 0) Then
                 MsgBox("请输入正确的仪表地址", MsgBoxStyle.OkOnly, "")
                 e.Cancel = True
             End If

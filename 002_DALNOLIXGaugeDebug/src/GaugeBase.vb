@@ -40,9 +40,10 @@ Public MustInherit Class GaugeBase
     Public mRWLock As New ReaderWriterLock
 
     '当前命令锁定
-    Protected _RWLockCommand As ReaderWriterLock
+    Protected _RWLockCommand As New ReaderWriterLock
     ''' <summary>
-    ''' The lock is created on first read of this property, not in the constructor.
+    ''' The lock is created with the gauge, so threads that read this first at the same time share
+    ''' one lock.
     ''' </summary>
     Public ReadOnly Property mRWLockWaitCommand As ReaderWriterLock Implements IProtocolRequest.mRWLockWaitCommand
         Get

@@ -154,6 +154,7 @@ Public Class GaugeEnraf : Inherits GaugeBase
         Dim vMessage As String = String.Empty
         If Me.mIsCommDirectly Then
             '已在测量中
+            vMessage = "已在测量中,不能进行此操作！"
             Return vMessage
         End If
         If Me.mContextProtocol Is Nothing OrElse Not TypeOf Me.mContextProtocol Is ProtocolEnraf Then

@@ -81,6 +81,7 @@ Public MustInherit Class IOAdapterBase
 
     Public Overridable Function init() As Boolean Implements ICaptain.init
         Me._Halt = False
+        Me._InitOK = True
     End Function
 
     ''' <summary>

@@ -69,8 +69,8 @@ Public Class MyConfig
                 ' Defaults are 9600 baud, 7 data bits, even parity, one stop bit, no handshake,
                 ' address 0 and a 3000 ms delay.
                 .baudRate = 9600
-                ' Takes the first serial port listed. With no ports present, this index throws.
-                .commPort = My.Computer.Ports.SerialPortNames(0)
+                ' Takes the first serial port listed. With no ports present, none is set.
+                .commPort = My.Computer.Ports.SerialPortNames.FirstOrDefault()
                 .dataBits = 7
                 .fCIUAddress = 0
                 .fDelayMSecond = 3000

@@ -41,11 +41,11 @@ Public MustInherit Class ProtocolBase
     ''' </summary>
     ''' <remarks></remarks>
     Public mPriorityGauge As GaugeBase
-    Protected _RWLockCommand As ReaderWriterLock
+    Protected _RWLockCommand As New ReaderWriterLock
     Public ReadOnly Property mRWLockWaitCommand As ReaderWriterLock Implements IProtocolRequest.mRWLockWaitCommand
         Get
-            ' Created on first access. Dispose reads this property, so the lock always exists
-            ' after disposal.
+            ' Created with the protocol, so threads that read this first at the same time share
+            ' one lock.
             If _RWLockCommand Is Nothing Then
                 _RWLockCommand = New ReaderWriterLock
             End If
@@ -249,7 +249,7 @@ Public MustInherit Class ProtocolBase
     Protected _pause As Boolean = False
     Private _lastBeatTime As DateTime = DateTime.Now
     Public Sub heartBeatBegin()
-        If Me._MutexPatrol.WaitOne(20, False) = False OrElse _Halt Then
+        If _Halt OrElse Me._MutexPatrol.WaitOne(20, False) = False Then
             Return
         End If
         Try
@@ -487,6 +487,7 @@ Public MustInherit Class ProtocolBase
     Public Overridable Function init() As Boolean
 
         _Halt = False
+        _InitOK = True
         Return True
     End Function
 

@@ -55,7 +55,7 @@ Public Class ProtocolEnraf
         Get
             ' mCIUFound is set by getInputMessage on any received data, so this stays False
             ' until something has arrived.
-            If Not mIOAdapter.disConnected And mCIUFound Then
+            If mIOAdapter IsNot Nothing AndAlso Not mIOAdapter.disConnected AndAlso mCIUFound Then
                 Return True
             Else
                 Return False
@@ -318,14 +318,14 @@ Public Class ProtocolEnraf
 
     Public Overrides Function runMainComm() As Boolean
         ' Waits up to 5 seconds for the patrol mutex; if it is not obtained, the adapter is
-        ' left as it is. Errors are shown, not thrown.
+        ' left as it is. Errors are shown, not thrown. True when the new adapter's port opened.
         If _MutexPatrol.WaitOne(5000, False) Then
             Try
                 closeIOAdapter()
                 Dim hTankAdapter As New TankCommunicationAdapter(mCommConfig, AddressOf getInputMessage)
                 mIOAdapter = hTankAdapter
                 mIOAdapter.init()
-                mIOAdapter.run(False)
+                Return mIOAdapter.run(False)
             Catch ex As Exception
                 MsgBox(ex.Message)
             Finally

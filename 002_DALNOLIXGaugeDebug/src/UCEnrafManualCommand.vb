@@ -22,6 +22,7 @@ Public Class UCEnrafManualCommand
             '取消自动巡测
             If _RequestAdapter IsNot Nothing Then
                 _RequestAdapter = Nothing
+                RemoveHandler mGauge.eValueReceived, AddressOf mGauge_valueReceived
             End If
             mGauge.mStopAutoPatrol = False
             RemoveHandler mGauge.eMissionExecute, AddressOf Gauge_eMissionExecute
@@ -78,6 +79,8 @@ Public Class UCEnrafManualCommand
             addSend(xHandCommandInput1.getInputCommand)
             mGauge.startManualMeasuring(xHandCommandInput1.mInputCommand, False)
         Catch ex As Exception
+            ' Ends the command as a failure, which completes the row and gives the input back.
+            mGauge.manualMeasureComplete("执行手工命令出现错误：" & ex.Message, Nothing, EnumMessageStatus.fail)
             MsgBox("执行手工命令出现错误：" & ex.Message, MsgBoxStyle.OkOnly, "")
         End Try
     End Sub
@@ -208,7 +211,8 @@ Public Class UCEnrafManualCommand
         checkControl(sender, True)
     End Sub
     Private Sub xTextCommand_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles xHandCommandInput1.ekeyUp
-        If e.KeyCode = Keys.Return Then
+        ' Return runs the command only where the button would.
+        If e.KeyCode = Keys.Return AndAlso xButtonManualCommand.Enabled Then
             doManualCommand()
         Else
             checkControl(sender, True)

@@ -10,6 +10,7 @@ Public Class ConfigTests
 
     Private ReadOnly mFile As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\MAX_GaugeDebug.xml"
     Private ReadOnly mKept As String = mFile & ".kept"
+    Private ReadOnly mSettings As DALNOLIX.GaugeDebug.My.MySettings = DALNOLIX.GaugeDebug.My.MySettings.Default
 
     Public Sub New()
         If File.Exists(mFile) Then File.Move(mFile, mKept)
@@ -18,6 +19,32 @@ Public Class ConfigTests
     Public Sub Dispose() Implements IDisposable.Dispose
         File.Delete(mFile)
         If File.Exists(mKept) Then File.Move(mKept, mFile)
+        mSettings.Reload()
+    End Sub
+
+    ''' <summary>
+    ''' Answers every message box that opens with pAnswer, as a user would, until disposed.
+    ''' </summary>
+    Friend Shared Function answering(pAnswer As DialogResult) As Timer
+        Dim lTimer As New Timer With {.Interval = 50}
+        AddHandler lTimer.Tick, Sub()
+                                    Dim lBox = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(p) p.GetType().Name = "MessageBoxForm")
+                                    If lBox IsNot Nothing Then lBox.DialogResult = pAnswer
+                                End Sub
+        lTimer.Start()
+        Return lTimer
+    End Function
+
+    ''' <summary>
+    ''' Lets the forms run until pDone holds, at most 15 s.
+    ''' </summary>
+    Private Shared Sub waitFor(pDone As Func(Of Boolean))
+        Dim lWatch = Stopwatch.StartNew()
+        Do Until pDone() OrElse lWatch.ElapsedMilliseconds > 15000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(pDone())
     End Sub
 
     <Fact>
@@ -54,6 +81,17 @@ Public Class ConfigTests
             lForm.ValidateChildren()
             Assert.Equal(5, lForm.xManualCommand.mGauge.mAddress)
             Assert.True(MyHub.mProtocol.mGaugeList.ContainsKey(5))
+            ' A decimal address is refused, not taken.
+            Using answering(DialogResult.OK)
+                lForm.xGaugeAddress.Text = "2.5"
+                lForm.ValidateChildren()
+            End Using
+            lForm.xGaugeAddress.Text = "5"
+            ' Switching the mode there and back restarts the line, and the typed gauge goes along.
+            lForm.xSwitchTimerCommand.Value = True
+            lForm.xSwitchTimerCommand.Value = False
+            Assert.Equal(5, lForm.xManualCommand.mGauge.mAddress)
+            Assert.Same(MyHub.mProtocol, lForm.xManualCommand.mGauge.mContextProtocol)
 
             ' Reconfigured with the known parameters unchanged: the panel takes the first gauge of
             ' the new protocol, the one the box shows.
@@ -71,6 +109,74 @@ Public Class ConfigTests
             Assert.Equal(1, lForm.xManualCommand.mGauge.mAddress)
             Assert.Same(MyHub.mProtocol, lForm.xManualCommand.mGauge.mContextProtocol)
             MyHub.mProtocol.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheManualPanelServesOnlyTheGaugeItShows()
+        mSettings.auto3A = True
+        Using lDevice As New DeviceStandIn(), lForm As New FrmMain
+            Dim lSaved As New MyConfig With {.mConfigComm = DeviceStandIn.config(0)}
+            lSaved.saveConfig()
+            lForm.Show()
+            Application.DoEvents()
+            Dim lPanel = lForm.xManualCommand
+            ' Return in a typed command does nothing while no gauge is set.
+            lPanel.xHandCommandInput1.mInputCommand = "BB"
+            GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lPanel.xHandCommandInput1.xCommand, {New KeyEventArgs(Keys.Return)})
+            Assert.Empty(lPanel.xListMessage.Items)
+
+            ' The 3A poll's values of a gauge left behind no longer reach the panel.
+            lPanel.xTimer.Interval = 50
+            lForm.xGaugeAddress.Text = "1"
+            lForm.ValidateChildren()
+            waitFor(Function() lPanel.x3A.Text <> "")
+            Dim lLeft = lPanel.mGauge
+            lForm.xGaugeAddress.Text = "2"
+            lForm.ValidateChildren()
+            lLeft.raiseEventValueReceivedHandler(EnumGaugeValueType._3A, "left")
+            Assert.NotEqual("left", lPanel.x3A.Text)
+
+            ' A command that cannot start ends as failed and gives the input back.
+            mSettings.auto3A = False
+            MyHub.mProtocol.Dispose()
+            Using answering(DialogResult.OK)
+                lPanel.xButtonManualCommand.PerformClick()
+            End Using
+            Assert.Contains("执行手工命令出现错误", lPanel.xListMessage.Items(0).SubItems(1).Text)
+            Assert.True(lPanel.xHandCommandInput1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheScanDialogHandsOnTheCIUAndTheGaugesItFound()
+        Using lDevice As New DeviceStandIn(), lDialog As New FMCommScan
+            MyHub.mConfig.mConfigComm = DeviceStandIn.config(0)
+            lDialog.Show()
+            For Each lPanel In {lDialog.xItemPanelCOM, lDialog.xItemPanelBaudRate, lDialog.xItemPanelParity}
+                For Each lItem As DevComponents.DotNetBar.CheckBoxItem In lPanel.Items
+                    lItem.Checked = {DeviceStandIn.mPort, "9600", "Even"}.Contains(lItem.Name)
+                Next
+            Next
+            ' A second click while a scan runs is ignored.
+            lDialog.xScanCIU.performClick()
+            lDialog.xScanCIU.performClick()
+            waitFor(Function() Not lDialog.xBackScanCIU.IsBusy)
+            lDialog.xCIUItems.Items(0).performClick()
+            Assert.True(lDialog.xOK.Enabled)
+
+            ' The second gauge scan, with the list cleared, finds the same gauges again.
+            Using answering(DialogResult.Yes)
+                For lRound = 1 To 2
+                    lDialog.xScanGauge.performClick()
+                    lDialog.xScanGauge.performClick()
+                    waitFor(Function() lDialog.xGaugeItems.Items.Count = 3)
+                    lDialog.xStopScanGauge.performClick()
+                    waitFor(Function() Not lDialog.xBackScanGauge.IsBusy)
+                Next
+            End Using
+            lDialog.xOK.PerformClick()
+            Assert.Equal({1, 2, 3}, MyHub.mConfig.mConfigComm.mGaugeList.Select(Function(p) p.mAddress))
         End Using
     End Sub
 

@@ -61,9 +61,34 @@ Public Class JobTests
         ' A typed address becomes a gauge of the protocol, as FrmMain.setGauge makes it.
         Dim lGauge As New GaugeEnraf(7) With {.mContextProtocol = mProtocol}
         mProtocol.mGaugeList.Add(7, lGauge)
-        Dim lEnd = manual(lGauge, "BB")
+        Dim lRunning = Task.Run(Function() manual(lGauge, "BB"))
+        Assert.True(SpinWait.SpinUntil(Function() lGauge.mIsCommDirectly, 5000))
+        ' A second command while the first still runs is refused.
+        Assert.False(lGauge.startManualMeasuring("BA", False))
+        Dim lEnd = lRunning.Result
         Assert.Equal(EnumMessageStatus.fail, lEnd.minfoStatus)
         Assert.Contains("超时", lEnd.mInfo)
+    End Sub
+
+    <Fact>
+    Public Sub AnAdapterTellsWhetherItsLineOpened()
+        Using ConfigTests.answering(DialogResult.OK)
+            ' No port named, as on a machine without any: no port is opened with its defaults.
+            Dim lConfig = DeviceStandIn.config(0)
+            lConfig.commPort = Nothing
+            Dim lAdapter As New TankCommunicationAdapter(lConfig, Nothing)
+            Assert.False(lAdapter.run(False))
+            Assert.Null(lAdapter.comPort)
+            lConfig.commPort = "/dev/ttyUSB96"
+            Assert.False(lAdapter.run(False))
+
+            ' A buffer size set before run is the opened port's.
+            lAdapter = New TankCommunicationAdapter(DeviceStandIn.config(0), Nothing)
+            lAdapter.readBufferSize = 8192
+            Assert.True(lAdapter.run(False))
+            Assert.Equal(8192, lAdapter.comPort.ReadBufferSize)
+            lAdapter.Dispose()
+        End Using
     End Sub
 
     <Fact>
