@@ -2,8 +2,8 @@
 # One entry for every part: ./project.sh setup | build | test | example | start
 set -euo pipefail
 cd "$(dirname "$0")"
-PROJECTS=(002_DALNOLIXGaugeDebug/src/DALNOLIXGaugeDebug.vbproj tests/*/*.vbproj examples/*/*.vbproj)
-PROGRAM=002_DALNOLIXGaugeDebug/src/bin/Debug/net48/DALNOLIXGaugeDebug.exe
+PROJECTS=(src/DALNOLIX.GaugeDebug/DALNOLIXGaugeDebug.vbproj tests/*/*.vbproj examples/*/*.vbproj)
+PROGRAM=src/DALNOLIX.GaugeDebug/bin/Debug/net48/DALNOLIXGaugeDebug.exe
 SHIM=$PWD/stubs/ioctlshim/ioctlshim.so
 RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 
