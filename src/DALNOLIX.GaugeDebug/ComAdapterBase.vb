@@ -66,7 +66,6 @@ Public MustInherit Class ComAdapterBase
         If Not (xComCtrl.IsOpen) Then
             Throw New IOAdapterException("串口未打开,无法发送数据")
         End If
-        Dim isSent As Boolean = False
         Try
             ' The acquire is outside the inner Try, so the Finally releases only a lock that
             ' was actually taken. A timeout propagates to the caller.
@@ -75,10 +74,7 @@ Public MustInherit Class ComAdapterBase
                 ' Checked again under the lock because closeCom may have cleared the port
                 ' since the checks above.
                 If xComCtrl IsNot Nothing AndAlso xComCtrl.IsOpen Then
-                    If Not mIsBackup AndAlso mIsVirtual Then
-                    End If
                     xComCtrl.Write(theData, 0, theData.Length)
-                    isSent = True
                 End If
             Finally
                 mRWLockIOAdapter.ReleaseWriterLock()

@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports DALNOLIX.GaugeDebug.Thermo
 ''' <summary>
 ''' This is the base for a gauge driven by its own thread. The gauge identity and all readings live
 ''' in mData, and changes are published through the four events.
@@ -140,7 +139,6 @@ Public MustInherit Class GaugeBase
     Public Overridable Function init() As Boolean
         'gauge
         'initialization gauge
-        Dim sqrt As New Random
         ' This clears any earlier halt so that a gauge stopped by Dispose or mHalt can run again
         ' after init.
         _Halt = False

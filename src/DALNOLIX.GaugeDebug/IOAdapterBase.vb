@@ -122,10 +122,6 @@ Public MustInherit Class IOAdapterBase
 
     Public Overridable Sub receiveData(ByVal pData() As Byte)
         If Me.dReceiveData IsNot Nothing Then
-
-            If Not Me.mIsBackup AndAlso Not Me.mIsVirtual Then
-            End If
-
             ' BeginInvoke runs the callback on a thread-pool thread, so it must not touch controls
             ' directly. A callback with more than one target throws here.
             Me.dReceiveData.BeginInvoke(pData, Nothing, Nothing)
