@@ -118,9 +118,9 @@ Public MustInherit Class ComAdapterBase
                 With xComCtrl
                     .PortName = mCommConfig.commPort
                     .BaudRate = mCommConfig.baudRate
-                    ' Enum.Parse throws when the configured name is not a Parity member, and
-                    ' the outer Catch reports it.
-                    .Parity = CType([Enum].Parse(GetType(Parity), mCommConfig.parity), Parity)
+                    ' The port rejects a value that is not a Parity member, and the outer Catch
+                    ' reports it.
+                    .Parity = mCommConfig.parity
                     .DataBits = mCommConfig.dataBits
                     .ReadBufferSize = _readBufferSize
                     .WriteBufferSize = _writeBufferSize

@@ -360,10 +360,8 @@ Public Class FMCommScan
 
         Else
             If e.UserState IsNot Nothing Then
-                Dim mPercent As Double
                 ' Count over total as a percent. 20 of 80 gives 25.
-                Dim percent As Double = Convert.ToInt32(e.UserState) / Convert.ToDouble(e.ProgressPercentage) * 100.0
-                mPercent = percent
+                Dim mPercent As Double = Convert.ToInt32(e.UserState) / Convert.ToDouble(e.ProgressPercentage) * 100.0
                 If Not Me.xCIUScanProgress.Visible Then
                     Me.xCIUScanProgress.Visible = True
                     Me.xStopScanCIU.Visible = True
@@ -521,10 +519,8 @@ Public Class FMCommScan
 
         Else
             If e.UserState IsNot Nothing Then
-                Dim mPercent As Double
                 ' Address 10 of 50 gives 20.
-                Dim percent As Double = Convert.ToInt32(e.UserState) / Convert.ToDouble(e.ProgressPercentage) * 100.0
-                mPercent = percent
+                Dim mPercent As Double = Convert.ToInt32(e.UserState) / Convert.ToDouble(e.ProgressPercentage) * 100.0
                 If Not Me.xGaugeScanProgress.Visible Then
                     Me.xGaugeScanProgress.Visible = True
                     Me.xStopScanGauge.Visible = True

@@ -180,7 +180,7 @@ Public Class FrmMain
 
         End If
 
-        checkControl((Me), True)
+        checkControl(Me, True)
 
     End Sub
     Private Sub setGauge(pGaugeConfig As Config_Gauge)
@@ -285,7 +285,7 @@ Public Class FrmMain
     ''' </summary>
     Private Sub xSwitchTimerCommand_ValueChanged(sender As Object, e As EventArgs) Handles xSwitchTimerCommand.ValueChanged
         My.Settings.TimerCommandEnabled = xSwitchTimerCommand.Value
-        If ((My.Settings.TimerCommandEnabled)) Then
+        If (My.Settings.TimerCommandEnabled) Then
             xManualCommand.Enabled = False
         Else
             xManualCommand.Enabled = True

@@ -145,7 +145,7 @@ Public Class PacketEnrafRequest
         Me.mRequestBuffer.Add(vBuffer(0))
         For vIndex = 1 To vBuffer.Length - 1
             Me.mRequestBuffer.Add(vBuffer(vIndex))
-            vCheckSum = CByte(vCheckSum Xor Convert.ToByte(vBuffer(vIndex) And Byte.Parse("7F", Globalization.NumberStyles.HexNumber)))
+            vCheckSum = CByte(vCheckSum Xor Convert.ToByte(vBuffer(vIndex) And &H7F))
         Next
         Me.mRequestBuffer.Add(vCheckSum)
         Return Me.mRequestBuffer.ToArray
@@ -203,7 +203,7 @@ Public Class PacketEnrafRequest
     End Sub
     Public Sub New(ByVal pProtocol As ProtocolBase, ByVal pGaugeAddress As Int32, ByVal pTypeOfRecordAsc As Int32, ByVal pImportant As Boolean)
         MyBase.new()
-        Me.mCIUAddress = CInt(pProtocol.mCIUAddress)
+        Me.mCIUAddress = pProtocol.mCIUAddress
         Me.mGaugeAddress = pGaugeAddress
         Me.mTypeOfRecord = ChrW(pTypeOfRecordAsc)
     End Sub

@@ -35,7 +35,7 @@ Public MustInherit Class PacketProtocolBase
         Dim crcCode As Byte = 0
         ' Arrays of zero or one byte give 0. E.g. {x, 0x41, 0xC2} gives 0x41 Xor 0x42 = 0x03.
         For i As Integer = 1 To pCommandBytes.Length - 1
-            crcCode = crcCode Xor Convert.ToByte(pCommandBytes(i) And Byte.Parse("7F", Globalization.NumberStyles.HexNumber))
+            crcCode = crcCode Xor Convert.ToByte(pCommandBytes(i) And &H7F)
         Next
         Return crcCode
 

@@ -78,8 +78,7 @@ Public Class ProtocolEnraf
             mIOAdapter = Nothing
         End If
         ' The adapter hands every received chunk to getInputMessage.
-        Dim hTankAdapter As New TankCommunicationAdapter(mCommConfig, AddressOf getInputMessage)
-        mIOAdapter = hTankAdapter
+        mIOAdapter = New TankCommunicationAdapter(mCommConfig, AddressOf getInputMessage)
         mIOAdapter.init()
     End Sub
 
@@ -322,8 +321,7 @@ Public Class ProtocolEnraf
         If _MutexPatrol.WaitOne(5000, False) Then
             Try
                 closeIOAdapter()
-                Dim hTankAdapter As New TankCommunicationAdapter(mCommConfig, AddressOf getInputMessage)
-                mIOAdapter = hTankAdapter
+                mIOAdapter = New TankCommunicationAdapter(mCommConfig, AddressOf getInputMessage)
                 mIOAdapter.init()
                 Return mIOAdapter.run(False)
             Catch ex As Exception
@@ -458,7 +456,7 @@ Public Class ProtocolEnraf
         If hResponse.mResult <> EMSuccessFail.resultSuccess Then
             Return hResponse.toSuccessFailResult()
         End If
-        Dim hRes As PacketEnrafResponse = CType(hResponse.mValue, PacketEnrafResponse)
+        Dim hRes As PacketEnrafResponse = hResponse.mValue
         ' Raised for every matched reply before it is handled, so listeners see it even if
         ' parsing fails.
         raiseCommandReceivedEvent(hRes)

@@ -11,7 +11,7 @@ Public Class UCCommPortConfig
         End Get
         Set(ByVal value As Config_CIU)
             _comRow = value
-            If Not _comRow Is Nothing AndAlso Not DesignMode AndAlso Not _comRow Is Nothing Then
+            If Not _comRow Is Nothing AndAlso Not DesignMode Then
                 Me.loadData()
             End If
 
@@ -41,15 +41,12 @@ Public Class UCCommPortConfig
 
                 cmbBaudrate.SelectedValue = .baudRate
 
-                ' The record holds parity, flow control and stop bits as enum names, parsed back
-                ' into enum values to match the list values. A name that is not in the enum
-                ' throws.
-                boxParity.SelectedValue = [Enum].Parse(GetType(Parity), .parity)
-                boxFlowCtrl.SelectedValue = [Enum].Parse(GetType(Handshake), .flowCtrl)
+                boxParity.SelectedValue = .parity
+                boxFlowCtrl.SelectedValue = .flowCtrl
 
                 boxDatabits.SelectedValue = .dataBits
 
-                boxStopBits.SelectedValue = [Enum].Parse(GetType(StopBits), .stopBits)
+                boxStopBits.SelectedValue = .stopBits
                 xTextBoxRemark.Text = .fRemark
             End With
 

@@ -33,12 +33,6 @@ Public Class UCEnrafManualCommand
         _currentItem = Nothing
     End Sub
 #End Region
-    Private ReadOnly Property mParentForm As FrmMain
-        Get
-            Return ParentForm
-        End Get
-    End Property
-
     Private Sub Gauge_eMissionExecute(sender As Object, e As GaugeMissionEventArgs)
         If Me.InvokeRequired Then
             Dim d As New _gauge_eMissionExecuteCaller(AddressOf Gauge_eMissionExecute)
@@ -132,7 +126,6 @@ Public Class UCEnrafManualCommand
             Dim d As New manualMeasuringCompleteCaller(AddressOf manualMeasuringComplete)
             Me.BeginInvoke(d, New Object() {pMessage, pValue, pResultStatus})
         Else
-            Dim pParentForm As FrmMain = mParentForm
             If pResultStatus = EnumMessageStatus.success Then
                 Dim pstring As String = pValue.ToString
                 ' Drops the first character and the last two of the reply, e.g. "X1234YZ" (length
