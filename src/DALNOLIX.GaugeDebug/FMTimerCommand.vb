@@ -44,9 +44,9 @@ Public Class FMTimerCommand
         Using dlg As New FMTimerCommandModify With {.mIsAdd = True, .mGaugeList = mGaugeList}
             dlg.mCurrentGaugeAddress = If(mSelectedCommand IsNot Nothing, mSelectedCommand.mGaugeAddress, MyHub.mMainForm.mGaugeAddress)
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim lGauge = mGaugeList.Find(Function(p) p.mAddress = dlg.mConfigCommond.mGaugeAddress)
-                dlg.mConfigCommond.mGaugeConfig = lGauge
-                lGauge.mCommandList.Add(dlg.mConfigCommond)
+                Dim lGauge = mGaugeList.Find(Function(p) p.mAddress = dlg.mConfigCommand.mGaugeAddress)
+                dlg.mConfigCommand.mGaugeConfig = lGauge
+                lGauge.mCommandList.Add(dlg.mConfigCommand)
                 mChanged = True
                 showData()
             End If
@@ -54,7 +54,7 @@ Public Class FMTimerCommand
     End Sub
 
     Private Sub xModify_Click(sender As Object, e As EventArgs) Handles xModify.Click
-        Using dlg As New FMTimerCommandModify With {.mIsAdd = False, .mGaugeList = mGaugeList, .mConfigCommond = mSelectedCommand}
+        Using dlg As New FMTimerCommandModify With {.mIsAdd = False, .mGaugeList = mGaugeList, .mConfigCommand = mSelectedCommand}
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 mChanged = True
                 showData()

@@ -5,10 +5,10 @@ Public Class FMTimerCommandModify
     Public Property mIsAdd As Boolean
     Public Property mCurrentGaugeAddress As Integer
     Public Property mGaugeList As List(Of Config_Gauge)
-    Public Property mConfigCommond As Config_Command
+    Public Property mConfigCommand As Config_Command
 
     Private Sub FMTimerCommandModify_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-        If Not mIsAdd AndAlso mConfigCommond Is Nothing Then
+        If Not mIsAdd AndAlso mConfigCommand Is Nothing Then
             MsgBox("请选择要修改的命令项", , My.Application.Info.Title)
             ' Setting DialogResult during Load closes the modal dialog at once.
             DialogResult = Windows.Forms.DialogResult.Cancel
@@ -30,8 +30,8 @@ Public Class FMTimerCommandModify
     End Sub
 
     Private Sub showData()
-        If mConfigCommond IsNot Nothing Then
-            With mConfigCommond
+        If mConfigCommand IsNot Nothing Then
+            With mConfigCommand
                 xCommand.Text = .mCommand
                 xNeedSave.Checked = .mNeedSave
                 xRemark.Text = .mRemark
@@ -49,9 +49,9 @@ Public Class FMTimerCommandModify
                 End Sub)
         End If
 
-        If Not mIsAdd AndAlso mConfigCommond IsNot Nothing Then
+        If Not mIsAdd AndAlso mConfigCommand IsNot Nothing Then
             ' The gauge is locked when editing, and xOK_Click never writes the address back.
-            xGaugeList.SelectedIndex = xGaugeList.Items.IndexOf(mConfigCommond.mGaugeAddress)
+            xGaugeList.SelectedIndex = xGaugeList.Items.IndexOf(mConfigCommand.mGaugeAddress)
             xGaugeList.Enabled = False
         Else
             If xGaugeList.Items.Count > 0 Then
@@ -64,7 +64,7 @@ Public Class FMTimerCommandModify
 
     Private Sub xOK_Click(sender As System.Object, e As System.EventArgs) Handles xOK.Click
         If mIsAdd Then
-            mConfigCommond = New Config_Command With {
+            mConfigCommand = New Config_Command With {
                 .mCommand = xCommand.Text.Trim(),
                 .mGaugeAddress = CInt(xGaugeList.SelectedItem),
                 .mNeedSave = xNeedSave.Checked,
@@ -72,7 +72,7 @@ Public Class FMTimerCommandModify
             }
         Else
             ' Edits go into the caller's own object, not a copy.
-            With mConfigCommond
+            With mConfigCommand
                 .mCommand = xCommand.Text.Trim()
                 .mNeedSave = xNeedSave.Checked
                 .mRemark = xRemark.Text

@@ -159,21 +159,21 @@ Public Class FrmMain
         ' A negative address stores the value but creates no gauge.
         If (pGaugeAddress >= 0) Then
 
-            Dim m1 As GaugeBase
+            Dim vGauge As GaugeBase
             ' Reuses the gauge already in the protocol's list, so adding the same address twice
             ' never hits a duplicate key.
             If (mProtocol.mGaugeList.ContainsKey(pGaugeAddress)) Then
-                m1 = mProtocol.mGaugeList(pGaugeAddress)
+                vGauge = mProtocol.mGaugeList(pGaugeAddress)
             Else
-                m1 = New GaugeEnraf(pGaugeAddress)
-                m1.mContextProtocol = mProtocol
-                mProtocol.mGaugeList.Add(pGaugeAddress, m1)
+                vGauge = New GaugeEnraf(pGaugeAddress)
+                vGauge.mContextProtocol = mProtocol
+                mProtocol.mGaugeList.Add(pGaugeAddress, vGauge)
             End If
 
             ' The handler is taken off the gauge shown before, which may be this one, so it is
             ' attached once.
             If (xManualCommand.mGauge IsNot Nothing) Then RemoveHandler xManualCommand.mGauge.eMissionExecute, AddressOf Me.Gauge_eMissionExecute
-            xManualCommand.setGauge(m1)
+            xManualCommand.setGauge(vGauge)
             If (xManualCommand.mGauge IsNot Nothing) Then
                 AddHandler xManualCommand.mGauge.eMissionExecute, AddressOf Me.Gauge_eMissionExecute
             End If

@@ -622,7 +622,7 @@ Public MustInherit Class ProtocolParseBase
     ''' the first other character after that run. For "L=+00123.4mm" the run is "+00123.4" and the
     ''' result is 123.4. A later number in the same message is ignored.
     ''' </summary>
-    Protected Shared Function parseNumerString(ByVal pMessage As String) As Double
+    Protected Shared Function parseNumberString(ByVal pMessage As String) As Double
         Dim rString As String = String.Empty
         Dim rhasSeed As Boolean = False
         For Each eChar As Char In pMessage

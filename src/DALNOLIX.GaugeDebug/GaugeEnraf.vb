@@ -28,9 +28,9 @@ Public Class GaugeEnraf : Inherits GaugeBase
         End If
         ' Dequeue followed by Enqueue rotates the queue. Commands come round in turn, for example
         ' A, B, C, A, and the count never changes.
-        Dim vGauge As Config_Command = Me.mPatrolCommands.Dequeue()
-        Me.mPatrolCommands.Enqueue(vGauge)
-        Return vGauge
+        Dim vCommand As Config_Command = Me.mPatrolCommands.Dequeue()
+        Me.mPatrolCommands.Enqueue(vCommand)
+        Return vCommand
     End Function
     ''' <summary>
     ''' 批量查询命令的个数，方便跟踪进度

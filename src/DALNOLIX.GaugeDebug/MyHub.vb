@@ -13,7 +13,7 @@ Public Class LogHelper
     ''' <summary>
     ''' Logs through the FrmMain logger at Error level, the same as writeError.
     ''' </summary>
-    Public Sub writerDebug(msg As String)
+    Public Sub writeDebug(msg As String)
         log4net.LogManager.GetLogger(GetType(FrmMain)).[Error](msg)
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports System.Text
 Public MustInherit Class PacketRequestBase : Inherits PacketProtocolBase
 
-    Public mRespose As PacketResponseBase
+    Public mResponse As PacketResponseBase
 
     Public mIsRemotingRequest As Boolean = False '(coord & mainboard)
     Public mRequestBuffer As New List(Of Byte)

@@ -143,12 +143,12 @@ Public MustInherit Class ProtocolBase
     ''' <remarks></remarks>
     Public Event eMessageReceived As InstrumentMessageReceivedEventHandler
     Public mGaugeList As New Dictionary(Of Integer, GaugeBase)
-    Protected Sub raiseCommandNotReceivedEvent(pPakcet As ProtocolErrorDataEventArgs)
+    Protected Sub raiseCommandNotReceivedEvent(pPacket As ProtocolErrorDataEventArgs)
         clearWaitGauge()
-        RaiseEvent eMessageNotReceived(Me, pPakcet)
+        RaiseEvent eMessageNotReceived(Me, pPacket)
     End Sub
-    Protected Sub raiseCommandReceivedEvent(pPakcet As PacketResponseBase)
-        RaiseEvent eMessageReceived(Me, New ProtocolDataEventArgs(pPakcet))
+    Protected Sub raiseCommandReceivedEvent(pPacket As PacketResponseBase)
+        RaiseEvent eMessageReceived(Me, New ProtocolDataEventArgs(pPacket))
     End Sub
     ''' <summary>
     ''' Each timeout counts one try. Below _tryCountMax the same packet is resent and False is
@@ -370,8 +370,8 @@ Public MustInherit Class ProtocolBase
         mCIUAddress = pComm.fCIUAddress
         ' Every configured gauge becomes a GaugeEnraf. Calling again skips gauges whose
         ' address is already listed.
-        For Each xGaugeList As Config_Gauge In pComm.mGaugeList
-            Dim xGauge As GaugeEnraf = New GaugeEnraf(xGaugeList)
+        For Each xGaugeConfig As Config_Gauge In pComm.mGaugeList
+            Dim xGauge As GaugeEnraf = New GaugeEnraf(xGaugeConfig)
             addGauge(xGauge)
         Next
         ' Clears _Halt, so a halted protocol can be reused after init.
@@ -530,7 +530,7 @@ Public MustInherit Class ProtocolBase
     ''' <param name="pMessage"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function parseNumerString(pMessage As String) As Double
+    Public Shared Function parseNumberString(pMessage As String) As Double
         ' Takes the first run of number characters and stops at the first character after it.
         ' Val then reads its leading number and returns 0 for an empty string. For example,
         ' "L=+12.5mm" gives "+12.5" and 12.5. "1.5E3" gives 1.5, because E is not collected.

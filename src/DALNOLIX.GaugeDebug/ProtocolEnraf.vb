@@ -139,7 +139,7 @@ Public Class ProtocolEnraf
         If mGaugeList.Count = 0 Then
             Return False
         End If
-        Dim hCounter As Boolean = False
+        Dim hWasReset As Boolean = False
         ' The enumerator may be reset once per call. A second end of list without a send means
         ' no gauge produced a command. For example, three gauges with nothing to send are each
         ' visited twice, and then the message is raised.
@@ -150,7 +150,7 @@ Public Class ProtocolEnraf
                 End If
                 Dim hGauge As GaugeEnraf = _GaugeEnumerator.Current
                 If hGauge Is Nothing Then
-                    MyHub.mLogHelper.writerDebug("pGauge is nothing")
+                    MyHub.mLogHelper.writeDebug("pGauge is nothing")
                     Exit Do
                 End If
                 ' While a priority gauge is set, every other gauge is skipped until it is
@@ -182,11 +182,11 @@ Public Class ProtocolEnraf
                     End If
                 End If
             Else
-                If hCounter = True Then
+                If hWasReset = True Then
                     MyHub.mProtocol.raiseMessageEvent("所有的仪表都没有配置定时命令,请为每个仪表配置定时命令!")
                     Exit Do
                 Else
-                    hCounter = True
+                    hWasReset = True
                     _GaugeEnumerator.Reset()
                 End If
             End If
@@ -509,7 +509,7 @@ Public Class ProtocolEnraf
                 If hRequest.compareAnswer(hResponse, False) = False Then
                     Return SuccessFailResult(Of PacketEnrafResponse).mDoNothing
                 End If
-                hRequest.mRespose = hResponse
+                hRequest.mResponse = hResponse
                 hResponse.mRequest = hRequest
                 ' Cleared so a repeated reply cannot match the same request twice. The Return
                 ' still releases the mutex in Finally.

@@ -58,8 +58,8 @@ Public Class PacketTests
         Assert.True(lCIU.mIsCIUCommand)
         Assert.Equal("B", lCIU.mCIUValue)
         Assert.False(New PacketEnrafResponse(0).parse(frame("")))
-        Assert.Equal(12.5, ProtocolBase.parseNumerString("L=+12.5mm"))
-        Assert.Equal(1.5, ProtocolBase.parseNumerString("1.5E3"))
+        Assert.Equal(12.5, ProtocolBase.parseNumberString("L=+12.5mm"))
+        Assert.Equal(1.5, ProtocolBase.parseNumberString("1.5E3"))
     End Sub
 
     <Fact>
